@@ -342,6 +342,79 @@ Partial Public Class MainForm
 
 
     End Sub
+    Private Sub Comport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Opens the chosen port. Mono never raises DataReceived, so a thread of the program's own
+        ' reads the port and hands each line to SetText.
+        If SerialPort1.IsOpen Then SerialPort1.Close()
+        SerialPort1.PortName = CType(sender, MenuItem).Text
+        SerialPort1.Open()
+        ZeroButton.Visible = True
+        Suspend.Visible = True
+        Dim reader As New Thread(AddressOf ReadSerialPort)
+        reader.IsBackground = True
+        reader.Start()
+    End Sub
+
+    Private Sub ReadSerialPort()
+        ' Ends when the port is closed or the form is gone.
+        Try
+            While SerialPort1.IsOpen
+                SetText(SerialPort1.ReadLine())
+            End While
+        Catch excpt As Exception
+        End Try
+    End Sub
+
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' USB Port has no items until it lists the ports, so it raises Click; once it has them it
+        ' raises Popup. Either way the list is made afresh.
+        AddHandler myMenuItemUSBPort.Click, AddressOf myMenuItemUSBPort_Click
+        AddHandler myMenuItemUSBPort.Popup, AddressOf myMenuItemUSBPort_Click
+        AddHandler myMenuItemLogFile.Click, AddressOf myMenuItemLogFile_Click
+        AddHandler myMenuItemCommand.Click, AddressOf myMenuItemCommand_Click
+        AddHandler myMenuItemInformation.Click, AddressOf myMenuIteminformation_Click
+        AddHandler myMenuItemAbout.Click, AddressOf myMenuItemabout_Click
+        AddHandler myMenuItemfinish.Click, AddressOf myMenuItemfinish_Click
+        myMenuItemHelp.MenuItems.Add(myMenuItemInformation)
+        myMenuItemHelp.MenuItems.Add(myMenuItemAbout)
+        mnuBar.MenuItems.AddRange(New MenuItem() {myMenuItemUSBPort, myMenuItemLogFile, myMenuItemCommand, myMenuItemHelp, myMenuItemfinish})
+        Me.Menu = mnuBar
+        ' Timer1_Tick removes one point for each it adds, so each series starts full.
+        For x As Integer = 1 To Dimension
+            PmodeSeries.Points.AddXY(x, 0)
+            SmodeSeries.Points.AddXY(x, 0)
+            ModeDifferenceSeries.Points.AddXY(x, 0)
+            HeaterSeries.Points.AddXY(x, 0)
+        Next
+        ' P-Mode is the active button at start.
+        Chart1.Series.Clear()
+        Chart1.Series.Add(PmodeSeries)
+        Chart1.Series(0).Color = Color.FromArgb(0, 140, 0)
+        Chart1.Series.Add(SmodeSeries)
+        Timer1.Start()
+        MFLoaded = 1
+    End Sub
+
+    ''' <summary>
+    ''' With changed parameters, asks whether to save them first; Cancel keeps the window open.
+    ''' </summary>
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If ParametersHaveChanged <> 0 Then
+            Dim answer As DialogResult = SaveChangedParameters.ShowDialog()
+            If answer = Windows.Forms.DialogResult.Yes Then
+                ' Sent now by the timer's own code, as the program is about to end.
+                Command.a = 10303
+                Command.NewCommandFlag = 1
+                Timer1_Tick(Me, e)
+            ElseIf answer <> Windows.Forms.DialogResult.No Then
+                e.Cancel = True
+                Return
+            End If
+        End If
+        If Capture_Enable = 1 Then captureFile.Close()
+        SerialPort1.Close()
+    End Sub
+
     Private Sub myMenuIteminformation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Display information about the microcontroller firmware main routine
         information.ShowDialog()
@@ -607,10 +680,6 @@ Partial Public Class MainForm
                 RangeUnits.Visible = True
             End If
         End If
-        ' This runs after the graph test, so the scale control stays visible even when the graph
-        ' is off.
-        NumericUpDown_Scale.Visible = True
-
     End Sub
 
 

@@ -36,7 +36,7 @@ Partial Public Class MainForm
             Graph_Averaging_CheckBox.Visible = False
             Compression_Label.Visible = False
             NumericUpDown_Scale.Visible = False
-            Label_Range.Visible = True
+            Label_Range.Visible = False
             ComboBox_Range.Visible = False
             RangeUnits.Visible = False
             YAxis_Label.Visible = False

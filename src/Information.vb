@@ -1,0 +1,3 @@
+Public Class Information
+
+End Class
