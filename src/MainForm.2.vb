@@ -347,19 +347,26 @@ Partial Public Class MainForm
         ' reads the port and hands each line to SetText.
         If SerialPort1.IsOpen Then SerialPort1.Close()
         SerialPort1.PortName = CType(sender, MenuItem).Text
+        ' A read gives up now and then, so that the thread sees the port close.
+        SerialPort1.ReadTimeout = 500
         SerialPort1.Open()
         ZeroButton.Visible = True
         Suspend.Visible = True
         Dim reader As New Thread(AddressOf ReadSerialPort)
         reader.IsBackground = True
-        reader.Start()
+        reader.Start(SerialPort1.BaseStream)
     End Sub
 
-    Private Sub ReadSerialPort()
-        ' Ends when the port is closed or the form is gone.
+    ''' <summary>
+    ''' Ends when the port is closed or opened anew, or the form is gone.
+    ''' </summary>
+    Private Sub ReadSerialPort(ByVal stream As Object)
         Try
-            While SerialPort1.IsOpen
-                SetText(SerialPort1.ReadLine())
+            While SerialPort1.IsOpen AndAlso SerialPort1.BaseStream Is stream
+                Try
+                    SetText(SerialPort1.ReadLine())
+                Catch excpt As TimeoutException
+                End Try
             End While
         Catch excpt As Exception
         End Try
