@@ -70,7 +70,7 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Disposes every open form, so that the next use of a default instance makes it anew, and
+    ''' Disposes every open form and the Command and About instances, so that the next use of a default instance makes it anew, and
     ''' shows a new main window as the program does at start.
     ''' </summary>
     Public Function FreshMainForm() As Global.uSLC1GUI.MainForm
@@ -78,6 +78,8 @@ Friend Module Ui
                        For Each form In Application.OpenForms.Cast(Of Form)().ToList()
                            form.Dispose()
                        Next
+                       Forms().Command = Nothing
+                       Forms().About = Nothing
                        Forms().MainForm.Show()
                        Return Forms().MainForm
                    End Function)
@@ -97,6 +99,7 @@ Friend Class Pty
     Public ReadOnly Controller As SerialPort
     Public ReadOnly ProgramEnd As String = Path.Combine(Folder, "program")
     Private SerialNumber As Integer = 0
+    Private Connected As Global.uSLC1GUI.MainForm
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -113,6 +116,7 @@ Friend Class Pty
     ''' Connects the main window through the port item the program would list, as a click on it.
     ''' </summary>
     Public Sub Connect(form As Global.uSLC1GUI.MainForm)
+        Connected = form
         Run(Sub() CallPrivate(form, "Comport_Click", New MenuItem(ProgramEnd), EventArgs.Empty))
     End Sub
 
@@ -124,7 +128,11 @@ Friend Class Pty
         Controller.Write(String.Join(" ", p, s, heater, SerialNumber, code, data) & vbLf)
     End Sub
 
+    ''' <summary>
+    ''' The program's port closes first: after a hang-up Mono's ReadLine returns empty lines.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        If Connected IsNot Nothing Then Run(Sub() Connected.SerialPort1.Close())
         Socat.Kill()
         Socat.WaitForExit()
         Controller.Dispose()
