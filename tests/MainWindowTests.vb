@@ -102,7 +102,7 @@ Public Class MainWindowTests
             For i As Integer = 1 To 10
                 pty.Sample(100, 256, 0, 0, 0)
             Next
-            WaitFor(Function() form.Pmode = 100 * 5 / 1023.0, "the last sample")
+            WaitFor(Function() form.previousserialnumber = 15, "the last sample")
             Run(Sub() form.GraphControl.PerformClick())
             Run(Sub() CallPrivate(form, "Timer1_Tick", form, EventArgs.Empty))
             Assert.Equal(2.502, Run(Function() form.PmodeSeries.Points.Last().Y), 3)
