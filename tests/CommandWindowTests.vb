@@ -117,10 +117,10 @@ Public Class CommandWindowTests
                           (command.Save_User_Paraeters_Button, "10303", New Func(Of Form)(Function() Forms().SaveUserParameters))}
             For Each entry In memory
                 For Each answer In {"Cancel_Button", "Confirm_Button"}
-                    Post(Sub() entry.Item1.PerformClick())
+                    Dim click = Post(Sub() entry.Item1.PerformClick())
                     WaitFor(Function() entry.Item3().Visible, entry.Item2)
                     Run(Sub() CType(Control(entry.Item3(), answer), Button).PerformClick())
-                    WaitFor(Function() Not entry.Item3().Visible, entry.Item2 & " closed")
+                    WaitFor(Function() click.IsCompleted, entry.Item2 & " closed")
                 Next
                 Assert.StartsWith(entry.Item2 & ":", pty.Controller.ReadLine())
             Next

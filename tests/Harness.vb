@@ -46,9 +46,9 @@ Friend Module Ui
     ''' <summary>
     ''' For what shows a modal dialog: the UI thread stays in it until the test answers.
     ''' </summary>
-    Public Sub Post(action As Action)
-        Marshal.BeginInvoke(action)
-    End Sub
+    Public Function Post(action As Action) As IAsyncResult
+        Return Marshal.BeginInvoke(action)
+    End Function
 
     Public Sub WaitFor(condition As Func(Of Boolean), what As String)
         Dim deadline = DateTime.Now.AddSeconds(10)
