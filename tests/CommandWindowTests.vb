@@ -1,3 +1,4 @@
+Imports System.Threading
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -124,6 +125,8 @@ Public Class CommandWindowTests
                 Next
                 Assert.StartsWith(entry.Item2 & ":", pty.Controller.ReadLine())
             Next
+            Thread.Sleep(200)
+            Assert.Equal(0, pty.Controller.BytesToRead)
         End Using
     End Sub
 
