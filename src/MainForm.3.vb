@@ -121,7 +121,7 @@ Partial Public Class MainForm
             PmodeCurrentValueCorrection = PmodeCurrentValueCorrection + currentPmodeValue - SuspendPmodeCurrentValue
             SmodeCurrentValueCorrection = SmodeCurrentValueCorrection + currentSmodeValue - SuspendSmodeCurrentValue
             ModeDifferenceCurrentValueCorrection = ModeDifferenceCurrentValueCorrection + currentModeDifferenceValue - SuspendModeDifferenceCurrentValue
-            HeaterCurrentValueCorrection = HeaterCurrentValueCorrection + currentValue - SuspendHeaterCurrentValue
+            HeaterCurrentValueCorrection = HeaterCurrentValueCorrection + currentHeaterValue - SuspendHeaterCurrentValue
 
             SuspendFlag = 0
 

@@ -85,6 +85,7 @@ Public Class MainWindowTests
             Run(Sub() form.Suspend.PerformClick())
             pty.Sample(512, 256, 255, 0, 0)
             WaitFor(Function() form.ValueDisplay.Text = "19.0", "the resumed average")
+            Assert.Equal(0.0, Run(Function() form.HeaterCurrentValueCorrection))
         End Using
     End Sub
 
