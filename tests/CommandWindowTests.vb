@@ -104,6 +104,9 @@ Public Class CommandWindowTests
                 End Sub)
             Assert.Equal("37:25:0:0:*", pty.Controller.ReadLine())
             Assert.Equal(37, Run(Function() Form.ParametersHaveChanged))
+            ' The box shows the command the controller reports, not the one sent.
+            pty.Sample(512, 512, 0, 101, 36)
+            WaitFor(Function() command.TextBox_Command.Text = "36", "the monitored command")
         End Using
     End Sub
 
