@@ -16,9 +16,9 @@ Partial Public Class MainForm
         If Chart1.InvokeRequired Then
             Dim d As New SetTextCallback(AddressOf SetText)
             ' Invoke is synchronous, so the reading thread waits here until the UI thread has
-            ' handled the whole chunk, then falls through to the IgnoreCount step at the end of
-            ' this method.
+            ' handled the whole chunk, the IgnoreCount step at the end of this method included.
             Me.Invoke(d, New Object() {[text]})
+            Return
         Else
             ' This Try wraps the whole loop, so a parse exception on one line also drops every
             ' later line in the same chunk.
@@ -301,9 +301,8 @@ Partial Public Class MainForm
             Catch excpt As Exception
             End Try
         End If
-        ' This runs on both branches of the InvokeRequired test, so a chunk marshalled through
-        ' Invoke reaches it once inside the UI-thread call and again when Invoke returns. It
-        ' counts chunks, not lines, and the Else clamps any negative value back to 0.
+        ' This runs on the UI thread only, once a chunk. It counts chunks, not lines, and the Else
+        ' clamps any negative value back to 0.
         If IgnoreCount > 0 Then
             IgnoreCount = IgnoreCount - 1
         Else

@@ -7,11 +7,11 @@ Public Class PlayGround
         Me.Label2.Text = ""
         ' Moving the origin to the far corner before turning 180 degrees keeps the upside-down
         ' text inside the label's client area.
-        e.Graphics.TranslateTransform(Label2.ClientSize.Width, Label1.ClientSize.Height)
+        e.Graphics.TranslateTransform(Label2.ClientSize.Width, Label2.ClientSize.Height)
         e.Graphics.RotateTransform(180)
-        e.Graphics.DrawString("upside down string", Label1.Font,
+        e.Graphics.DrawString("upside down string", Label2.Font,
                                 Brushes.Black,
-                                Label1.ClientRectangle)
+                                Label2.ClientRectangle)
     End Sub
 
 
