@@ -660,9 +660,9 @@ Public Class Command
     End Sub
 
     Private Sub Save_User_Parameters_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save_User_Paraeters_Button.Click
-        ' This also runs only after the save dialog has closed.
-        SaveUserParameters.ShowDialog()
-        MainForm.ParametersHaveChanged = 0
+        ' This also runs only after the save dialog has closed; a cancelled save leaves the
+        ' parameters changed.
+        If SaveUserParameters.ShowDialog() = DialogResult.OK Then MainForm.ParametersHaveChanged = 0
     End Sub
 
     ''' <summary>

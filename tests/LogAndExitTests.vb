@@ -74,6 +74,11 @@ Public Class LogAndExitTests
                     CallPrivate(Forms().Command, "PG_NumericUpDown_Click", Nothing, EventArgs.Empty)
                 End Sub)
             Assert.StartsWith("36:", pty.Controller.ReadLine())
+            ' A cancelled save leaves them changed.
+            Dim save = Post(Sub() Forms().Command.Save_User_Paraeters_Button.PerformClick())
+            WaitFor(Function() Forms().SaveUserParameters.Visible, "the save dialog")
+            Run(Sub() CType(Control(Forms().SaveUserParameters, "Cancel_Button"), Button).PerformClick())
+            WaitFor(Function() save.IsCompleted, "the cancelled save")
             Dim finish = Post(Sub() CallPrivate(Form, "myMenuItemfinish_Click", Nothing, EventArgs.Empty))
             WaitFor(Function() Forms().SaveChangedParameters.Visible, "the question")
             Run(Sub() CType(Control(Forms().SaveChangedParameters, answer), Button).PerformClick())
