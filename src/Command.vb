@@ -1,11 +1,11 @@
 ''' <summary>
-''' Settings dialog that turns each edit into one queued command. It fills a and Param1 to Param3,
-''' then raises NewCommandFlag. Its layout is restored from the MainForm Hold fields each time it
-''' opens.
+''' Settings dialog that turns each edit into one queued command. It fills CommandCode and Param1
+''' to Param3, then raises NewCommandFlag. Its layout is restored from the MainForm Hold fields
+''' each time it opens.
 ''' </summary>
 Public Class Command
 
-    Public a As Integer = 0
+    Public CommandCode As Integer = 0
     Public Param1 As Integer = 0
     Public Param2 As Integer = 0
     Public Param3 As Integer = 0
@@ -268,11 +268,11 @@ Public Class Command
     End Sub
 
     ''' <summary>
-    ''' Queues a parameter update for the selected state; a becomes 10 plus CommandState, so 10 to
-    ''' 17. Param1 goes back to tenths of a second, so 60 s is sent as 600.
+    ''' Queues a parameter update for the selected state; CommandCode becomes 10 plus CommandState,
+    ''' so 10 to 17. Param1 goes back to tenths of a second, so 60 s is sent as 600.
     ''' </summary>
     Private Sub Send_State_Parameters_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Send_State_Parameters_Button.Click
-        a = MainForm.CommandState + 10
+        CommandCode = MainForm.CommandState + 10
         Param1 = Convert.ToInt32(Param1_NumericUpDown.Value) * 10
 
         If MainForm.CommandState = 0 Or MainForm.CommandState = 7 Then Param2 = 0
@@ -291,12 +291,12 @@ Public Class Command
     End Sub
 
     ''' <summary>
-    ''' Uses the same parameter encoding as Send_State_Parameters, but a is 20 plus CommandState.
-    ''' Param3 carries 200 plus ten times the state, so Locked (5) gives 250.
+    ''' Uses the same parameter encoding as Send_State_Parameters, but CommandCode is 20 plus
+    ''' CommandState. Param3 carries 200 plus ten times the state, so Locked (5) gives 250.
     ''' </summary>
     Private Sub Command_Send_State_Change_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Send_State_Change_Button.Click
 
-        a = MainForm.CommandState + 20
+        CommandCode = MainForm.CommandState + 20
         Param1 = Convert.ToInt32(Param1_NumericUpDown.Value) * 10
 
         If MainForm.CommandState = 0 Or MainForm.CommandState = 7 Then Param2 = 0
@@ -374,7 +374,7 @@ Public Class Command
             Param1 = MainForm.Control_Register
             Param2 = 0
             Param3 = 0
-            a = 41
+            CommandCode = 41
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 41
 
@@ -399,7 +399,7 @@ Public Class Command
             Param2 = 0
             Param3 = 0
 
-            a = 41
+            CommandCode = 41
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 41
         End If
@@ -432,7 +432,7 @@ Public Class Command
         Param1 = MainForm.Offset
         Param2 = MainForm.Intensity
         Param3 = 0
-        a = 40
+        CommandCode = 40
         NewCommandFlag = 1
         MainForm.ParametersHaveChanged = 40
     End Sub
@@ -461,7 +461,7 @@ Public Class Command
         Param1 = MainForm.Offset
         Param2 = MainForm.Intensity
         Param3 = 0
-        a = 40
+        CommandCode = 40
         NewCommandFlag = 1
         MainForm.ParametersHaveChanged = 40
     End Sub
@@ -494,7 +494,7 @@ Public Class Command
             Param1 = MainForm.PModeMin
             Param2 = 0
             Param3 = 0
-            a = 31
+            CommandCode = 31
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 31
         End If
@@ -526,7 +526,7 @@ Public Class Command
             Param1 = MainForm.SModeMin
             Param2 = 0
             Param3 = 0
-            a = 33
+            CommandCode = 33
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 32
         End If
@@ -559,7 +559,7 @@ Public Class Command
             Param1 = MainForm.PModeMax
             Param2 = 0
             Param3 = 0
-            a = 32
+            CommandCode = 32
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 33
         End If
@@ -591,7 +591,7 @@ Public Class Command
             Param1 = MainForm.SModeMax
             Param2 = 0
             Param3 = 0
-            a = 34
+            CommandCode = 34
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 34
         End If
@@ -608,7 +608,7 @@ Public Class Command
             Param1 = (MainForm.ProportionalGain)
             Param2 = 0
             Param3 = 0
-            a = 36
+            CommandCode = 36
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 36
         End If
@@ -621,7 +621,7 @@ Public Class Command
             Param1 = (MainForm.IntegralGain)
             Param2 = 0
             Param3 = 0
-            a = 37
+            CommandCode = 37
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 37
         End If
@@ -634,7 +634,7 @@ Public Class Command
             Param1 = (MainForm.DifferentialGain)
             Param2 = 0
             Param3 = 0
-            a = 38
+            CommandCode = 38
             NewCommandFlag = 1
             MainForm.ParametersHaveChanged = 38
 

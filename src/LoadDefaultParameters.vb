@@ -2,7 +2,7 @@ Public Class LoadDefaultParameters
 
     Private Sub Confirm_Button_Click(sender As Object, e As EventArgs) Handles Confirm_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
-        Command.a = 10101
+        Command.CommandCode = 10101
         Command.NewCommandFlag = 1
         Me.Close()
     End Sub

@@ -3,7 +3,7 @@ Public Class LoadUserParameters
     Private Sub Confirm_Button_Click(sender As Object, e As EventArgs) Handles Confirm_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.OK
         ' High byte &H27 and low byte &HDA combine to &H27DA, which is 10202 decimal.
-        Command.a = &H27 * 256 + &HDA
+        Command.CommandCode = &H27 * 256 + &HDA
         Command.NewCommandFlag = 1
         Me.Close()
     End Sub

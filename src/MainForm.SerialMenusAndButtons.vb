@@ -409,7 +409,7 @@ Partial Public Class MainForm
             Dim answer As DialogResult = SaveChangedParameters.ShowDialog()
             If answer = Windows.Forms.DialogResult.Yes Then
                 ' Sent now by the timer's own code, as the program is about to end.
-                Command.a = 10303
+                Command.CommandCode = 10303
                 Command.NewCommandFlag = 1
                 Timer1_Tick(Me, e)
             ElseIf answer <> Windows.Forms.DialogResult.No Then

@@ -82,8 +82,8 @@ Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventAr
         If SerialPort1.IsOpen Then ' Checks to see if the serial port is open
             ' WriteLine appends SerialPort.NewLine after the frame. For example, command 5 with
             ' parameters 100, 0, 0 sends "5:100:0:0:*".
-            SerialPort1.WriteLine(Command.a.ToString("0") & ":" & Command.Param1.ToString("0") & ":" & Command.Param2.ToString("0") & ":" & Command.Param3.ToString("0") & ":*")
-            Command.Message_Textbox1.Text = Command.a.ToString("0") & ":" & Command.Param1.ToString("0") & ":" & Command.Param2.ToString("0") & ":" & Command.Param3.ToString("0") & ":*"
+            SerialPort1.WriteLine(Command.CommandCode.ToString("0") & ":" & Command.Param1.ToString("0") & ":" & Command.Param2.ToString("0") & ":" & Command.Param3.ToString("0") & ":*")
+            Command.Message_Textbox1.Text = Command.CommandCode.ToString("0") & ":" & Command.Param1.ToString("0") & ":" & Command.Param2.ToString("0") & ":" & Command.Param3.ToString("0") & ":*"
         End If
         ' The flag is cleared even when the port is closed, so a command queued while disconnected
         ' is dropped, not retried.

@@ -8,7 +8,7 @@ Public Class SaveUserParameters
 
 
         ' The command is set before its flag is raised, so a reader of the flag finds it ready.
-        Command.a = 10303
+        Command.CommandCode = 10303
         Command.NewCommandFlag = 1
         MainForm.ParametersHaveChanged = 0
         Me.Close()
