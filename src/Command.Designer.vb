@@ -25,7 +25,7 @@ Partial Class Command
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Command))
         Me.Graph_Label = New System.Windows.Forms.Label
         Me.ComboBox_State = New System.Windows.Forms.ComboBox
-        Me.State_Command__Label = New System.Windows.Forms.Label
+        Me.State_Command_Label = New System.Windows.Forms.Label
         Me.Param1_NumericUpDown = New System.Windows.Forms.NumericUpDown
         Me.Param1_Label = New System.Windows.Forms.Label
         Me.Param2_Label = New System.Windows.Forms.Label
@@ -67,7 +67,7 @@ Partial Class Command
         Me.Intensity_Units_Label = New System.Windows.Forms.Label
         Me.Intensity_Label = New System.Windows.Forms.Label
         Me.Load_User_Parameters_Button = New System.Windows.Forms.Button
-        Me.Save_User_Paraeters_Button = New System.Windows.Forms.Button
+        Me.Save_User_Parameters_Button = New System.Windows.Forms.Button
         Me.Send_State_Parameters_Button = New System.Windows.Forms.Button
         Me.Load_Default_Parameters_Button = New System.Windows.Forms.Button
         Me.Send_State_Change_Button = New System.Windows.Forms.Button
@@ -116,16 +116,16 @@ Partial Class Command
         Me.ComboBox_State.TabIndex = 102
         Me.ComboBox_State.Text = "Startup"
         '
-        'State_Command__Label
+        'State_Command_Label
         '
-        Me.State_Command__Label.Font = New System.Drawing.Font("Arial", 10.0!)
-        Me.State_Command__Label.Location = New System.Drawing.Point(13, 56)
-        Me.State_Command__Label.Name = "State_Command__Label"
-        Me.State_Command__Label.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.State_Command__Label.Size = New System.Drawing.Size(53, 31)
-        Me.State_Command__Label.TabIndex = 100
-        Me.State_Command__Label.Text = "State"
-        Me.State_Command__Label.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.State_Command_Label.Font = New System.Drawing.Font("Arial", 10.0!)
+        Me.State_Command_Label.Location = New System.Drawing.Point(13, 56)
+        Me.State_Command_Label.Name = "State_Command_Label"
+        Me.State_Command_Label.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.State_Command_Label.Size = New System.Drawing.Size(53, 31)
+        Me.State_Command_Label.TabIndex = 100
+        Me.State_Command_Label.Text = "State"
+        Me.State_Command_Label.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Param1_NumericUpDown
         '
@@ -595,19 +595,19 @@ Partial Class Command
         Me.Load_User_Parameters_Button.TabIndex = 147
         Me.Load_User_Parameters_Button.Text = "Load User Paremeters"
         '
-        'Save_User_Paraeters_Button
+        'Save_User_Parameters_Button
         '
-        Me.Save_User_Paraeters_Button.AccessibleDescription = ""
-        Me.Save_User_Paraeters_Button.AccessibleName = ""
-        Me.Save_User_Paraeters_Button.BackgroundImage = My.Resources.Resources.InActiveButton4
-        Me.Save_User_Paraeters_Button.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.Save_User_Paraeters_Button.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Save_User_Paraeters_Button.ImeMode = System.Windows.Forms.ImeMode.NoControl
-        Me.Save_User_Paraeters_Button.Location = New System.Drawing.Point(376, 364)
-        Me.Save_User_Paraeters_Button.Name = "Save_User_Paraeters_Button"
-        Me.Save_User_Paraeters_Button.Size = New System.Drawing.Size(150, 23)
-        Me.Save_User_Paraeters_Button.TabIndex = 146
-        Me.Save_User_Paraeters_Button.Text = "Save User Parameters"
+        Me.Save_User_Parameters_Button.AccessibleDescription = ""
+        Me.Save_User_Parameters_Button.AccessibleName = ""
+        Me.Save_User_Parameters_Button.BackgroundImage = My.Resources.Resources.InActiveButton4
+        Me.Save_User_Parameters_Button.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Save_User_Parameters_Button.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Save_User_Parameters_Button.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.Save_User_Parameters_Button.Location = New System.Drawing.Point(376, 364)
+        Me.Save_User_Parameters_Button.Name = "Save_User_Parameters_Button"
+        Me.Save_User_Parameters_Button.Size = New System.Drawing.Size(150, 23)
+        Me.Save_User_Parameters_Button.TabIndex = 146
+        Me.Save_User_Parameters_Button.Text = "Save User Parameters"
         '
         'Send_State_Parameters_Button
         '
@@ -856,7 +856,7 @@ Partial Class Command
         Me.Controls.Add(Me.ComboBox_Lock_Side)
         Me.Controls.Add(Me.Lock_Side_Label)
         Me.Controls.Add(Me.Load_User_Parameters_Button)
-        Me.Controls.Add(Me.Save_User_Paraeters_Button)
+        Me.Controls.Add(Me.Save_User_Parameters_Button)
         Me.Controls.Add(Me.Send_State_Parameters_Button)
         Me.Controls.Add(Me.Message_Textbox1)
         Me.Controls.Add(Me.Message_Label1)
@@ -894,7 +894,7 @@ Partial Class Command
         Me.Controls.Add(Me.Param1_Label)
         Me.Controls.Add(Me.Param1_NumericUpDown)
         Me.Controls.Add(Me.ComboBox_State)
-        Me.Controls.Add(Me.State_Command__Label)
+        Me.Controls.Add(Me.State_Command_Label)
         Me.Controls.Add(Me.Graph_Label)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
@@ -912,7 +912,7 @@ Partial Class Command
     End Sub
     Friend WithEvents Graph_Label As System.Windows.Forms.Label
     Friend WithEvents ComboBox_State As System.Windows.Forms.ComboBox
-    Friend WithEvents State_Command__Label As System.Windows.Forms.Label
+    Friend WithEvents State_Command_Label As System.Windows.Forms.Label
     Friend WithEvents Param1_NumericUpDown As System.Windows.Forms.NumericUpDown
     Friend WithEvents Param1_Label As System.Windows.Forms.Label
     Friend WithEvents Param2_Label As System.Windows.Forms.Label
@@ -948,7 +948,7 @@ Partial Class Command
     Friend WithEvents Message_Label1 As System.Windows.Forms.Label
     Friend WithEvents Message_Textbox1 As System.Windows.Forms.TextBox
     Friend WithEvents Send_State_Parameters_Button As System.Windows.Forms.Button
-    Friend WithEvents Save_User_Paraeters_Button As System.Windows.Forms.Button
+    Friend WithEvents Save_User_Parameters_Button As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Load_User_Parameters_Button As System.Windows.Forms.Button
     Friend WithEvents Lock_Side_Label As System.Windows.Forms.Label

@@ -659,7 +659,7 @@ Public Class Command
         LoadUserParameters.ShowDialog()
     End Sub
 
-    Private Sub Save_User_Parameters_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save_User_Paraeters_Button.Click
+    Private Sub Save_User_Parameters_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save_User_Parameters_Button.Click
         ' This also runs only after the save dialog has closed; a cancelled save leaves the
         ' parameters changed.
         If SaveUserParameters.ShowDialog() = DialogResult.OK Then MainForm.ParametersHaveChanged = 0

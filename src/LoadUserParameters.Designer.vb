@@ -26,7 +26,7 @@ Partial Class LoadUserParameters
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.Confirm_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
-        Me.Laod_User_Label = New System.Windows.Forms.Label()
+        Me.Load_User_Label = New System.Windows.Forms.Label()
         Me.Attention_Label = New System.Windows.Forms.Label()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -65,18 +65,18 @@ Partial Class LoadUserParameters
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Cancel"
         '
-        'Laod_User_Label
+        'Load_User_Label
         '
-        Me.Laod_User_Label.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Laod_User_Label.ForeColor = System.Drawing.Color.Black
-        Me.Laod_User_Label.Location = New System.Drawing.Point(31, 47)
-        Me.Laod_User_Label.Name = "Laod_User_Label"
-        Me.Laod_User_Label.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Laod_User_Label.Size = New System.Drawing.Size(375, 58)
-        Me.Laod_User_Label.TabIndex = 83
-        Me.Laod_User_Label.Text = "Load User Parameters will erase any changes to Locking Paremeters that were made i" & _
+        Me.Load_User_Label.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Load_User_Label.ForeColor = System.Drawing.Color.Black
+        Me.Load_User_Label.Location = New System.Drawing.Point(31, 47)
+        Me.Load_User_Label.Name = "Load_User_Label"
+        Me.Load_User_Label.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Load_User_Label.Size = New System.Drawing.Size(375, 58)
+        Me.Load_User_Label.TabIndex = 83
+        Me.Load_User_Label.Text = "Load User Parameters will erase any changes to Locking Paremeters that were made i" & _
             "n GUI!"
-        Me.Laod_User_Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.Load_User_Label.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Attention_Label
         '
@@ -98,7 +98,7 @@ Partial Class LoadUserParameters
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New System.Drawing.Size(435, 155)
         Me.Controls.Add(Me.Attention_Label)
-        Me.Controls.Add(Me.Laod_User_Label)
+        Me.Controls.Add(Me.Load_User_Label)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -114,6 +114,6 @@ Partial Class LoadUserParameters
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Confirm_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-    Friend WithEvents Laod_User_Label As System.Windows.Forms.Label
+    Friend WithEvents Load_User_Label As System.Windows.Forms.Label
     Friend WithEvents Attention_Label As System.Windows.Forms.Label
 End Class

@@ -27,7 +27,7 @@ Partial Class MainForm
     Friend WithEvents RangeUnits As System.Windows.Forms.Label
     Friend WithEvents Graph_Averaging_CheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents Pmode_V_Label As System.Windows.Forms.Label
-    Friend WithEvents Pmode__Label As System.Windows.Forms.Label
+    Friend WithEvents Pmode_Label As System.Windows.Forms.Label
     Friend WithEvents Pmode_Value As System.Windows.Forms.Label
     Friend WithEvents Smode_V_Label As System.Windows.Forms.Label
     Friend WithEvents Smode_Label As System.Windows.Forms.Label

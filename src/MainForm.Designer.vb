@@ -28,7 +28,7 @@ Partial Class MainForm
         Me.RangeUnits = New System.Windows.Forms.Label()
         Me.Graph_Averaging_CheckBox = New System.Windows.Forms.CheckBox()
         Me.Pmode_V_Label = New System.Windows.Forms.Label()
-        Me.Pmode__Label = New System.Windows.Forms.Label()
+        Me.Pmode_Label = New System.Windows.Forms.Label()
         Me.Pmode_Value = New System.Windows.Forms.Label()
         Me.Smode_V_Label = New System.Windows.Forms.Label()
         Me.Smode_Label = New System.Windows.Forms.Label()
@@ -274,16 +274,16 @@ Partial Class MainForm
         Me.Pmode_V_Label.Text = "V"
         Me.Pmode_V_Label.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'Pmode__Label
+        'Pmode_Label
         '
-        Me.Pmode__Label.AutoSize = True
-        Me.Pmode__Label.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Pmode__Label.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Pmode__Label.Location = New System.Drawing.Point(60, 29)
-        Me.Pmode__Label.Name = "Pmode__Label"
-        Me.Pmode__Label.Size = New System.Drawing.Size(67, 18)
-        Me.Pmode__Label.TabIndex = 132
-        Me.Pmode__Label.Text = "P-Mode:"
+        Me.Pmode_Label.AutoSize = True
+        Me.Pmode_Label.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Pmode_Label.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(190, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.Pmode_Label.Location = New System.Drawing.Point(60, 29)
+        Me.Pmode_Label.Name = "Pmode_Label"
+        Me.Pmode_Label.Size = New System.Drawing.Size(67, 18)
+        Me.Pmode_Label.TabIndex = 132
+        Me.Pmode_Label.Text = "P-Mode:"
         '
         'Pmode_Value
         '
@@ -1005,7 +1005,7 @@ Partial Class MainForm
         Me.Controls.Add(Me.Smode_Label)
         Me.Controls.Add(Me.Smode_Value)
         Me.Controls.Add(Me.Pmode_V_Label)
-        Me.Controls.Add(Me.Pmode__Label)
+        Me.Controls.Add(Me.Pmode_Label)
         Me.Controls.Add(Me.Pmode_Value)
         Me.Controls.Add(Me.Graph_Averaging_CheckBox)
         Me.Controls.Add(Me.RangeUnits)

@@ -118,7 +118,7 @@ Public Class CommandWindowTests
             ' Each use asks for the default instance, as the Command window does.
             Dim memory = {(command.Load_Default_Parameters_Button, "10101", New Func(Of Form)(Function() Forms().LoadDefaultParameters)),
                           (command.Load_User_Parameters_Button, "10202", New Func(Of Form)(Function() Forms().LoadUserParameters)),
-                          (command.Save_User_Paraeters_Button, "10303", New Func(Of Form)(Function() Forms().SaveUserParameters))}
+                          (command.Save_User_Parameters_Button, "10303", New Func(Of Form)(Function() Forms().SaveUserParameters))}
             For Each entry In memory
                 For Each answer In {"Cancel_Button", "Confirm_Button"}
                     Dim click = Post(Sub() entry.Item1.PerformClick())

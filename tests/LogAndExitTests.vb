@@ -75,7 +75,7 @@ Public Class LogAndExitTests
                 End Sub)
             Assert.StartsWith("36:", pty.Controller.ReadLine())
             ' A cancelled save leaves them changed.
-            Dim save = Post(Sub() Forms().Command.Save_User_Paraeters_Button.PerformClick())
+            Dim save = Post(Sub() Forms().Command.Save_User_Parameters_Button.PerformClick())
             WaitFor(Function() Forms().SaveUserParameters.Visible, "the save dialog")
             Run(Sub() CType(Control(Forms().SaveUserParameters, "Cancel_Button"), Button).PerformClick())
             WaitFor(Function() save.IsCompleted, "the cancelled save")
