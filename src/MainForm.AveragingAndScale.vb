@@ -22,7 +22,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Scroll fires only on user moves, so setting Value in code does not refresh the labels.
     ''' </summary>
-    Private Sub TrackBar1_selectionchangecommitted(sender As Object, e As System.EventArgs) Handles TrackBar1.Scroll
+    Private Sub TrackBar1_Scroll(sender As Object, e As System.EventArgs) Handles TrackBar1.Scroll
         '
         'changes and color and value of the averging time based on the track bar value
         '
@@ -74,14 +74,14 @@ Partial Public Class MainForm
     Private Sub NumericUpDown_Scale_valuechanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Scale.ValueChanged
 
         ' With SampleFrequency 12.25, scale 10 gives 100 and scale 1 gives 10.
-        temp2 = 122.5 / SampleFrequency * NumericUpDown_Scale.Value
+        axisSamples = 122.5 / SampleFrequency * NumericUpDown_Scale.Value
 
         ' From 100 up the label is rounded to a whole number. Below 100 it keeps one decimal, and
         ' values under 1 lose the leading zero, so 0.5 shows ".5".
-        If temp2 >= 100 Then
-            Axis_Label_Samples.Text = temp2.ToString("###00")
+        If axisSamples >= 100 Then
+            Axis_Label_Samples.Text = axisSamples.ToString("###00")
         Else
-            Axis_Label_Samples.Text = temp2.ToString("####.0")
+            Axis_Label_Samples.Text = axisSamples.ToString("####.0")
         End If
     End Sub
 

@@ -634,7 +634,7 @@ Partial Public Class MainForm
         End If
 
     End Sub
-    Private Sub Mode_Error_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Loop_Difference_Button.Click
+    Private Sub Loop_Difference_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Loop_Difference_Button.Click
 
         Pmode_Button.BackgroundImage = My.Resources.InActiveButton4
         Pmode_Button.ForeColor = Color.FromKnownColor(KnownColor.Black)

@@ -190,8 +190,8 @@ Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventAr
                     Heater_Drive_Value.Text = Heater.ToString("00.0") ' Display the heater value to 1 decimal place
                     ' Heater = 9 gives 127 and Heater = 99 gives 254. Heater must stay between 0
                     ' and about 100.8 to keep the component within 0..255.
-                    Temp1 = CInt(System.Math.Log10(Heater + 1) * 127)
-                    Heater_LED.ForeColor = Drawing.Color.FromArgb(Temp1, Temp1, 0)
+                    heaterLEDLevel = CInt(System.Math.Log10(Heater + 1) * 127)
+                    Heater_LED.ForeColor = Drawing.Color.FromArgb(heaterLEDLevel, heaterLEDLevel, 0)
                 End If
                 PreviousHeaterToDisplay = Heater ' Prevent repetition of this command
             Else

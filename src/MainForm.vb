@@ -158,8 +158,8 @@ Partial Public Class MainForm
     Private range As Double = 0
     Private ScrollRate As Integer = 1
     Public MFLoaded As Integer = 0
-    Private temp1 As Integer = 0
-    Private temp2 As Double = 0.0
+    Private heaterLEDLevel As Integer = 0
+    Private axisSamples As Double = 0.0
     Private zero As Double = 0.0
     Private ClearCounter As Integer = 0           'Clears graph when = 0
     Private DP32COMCounts As Integer = 0

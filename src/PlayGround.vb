@@ -17,14 +17,14 @@ Public Class PlayGround
 
     Private Sub PModeMinTextbox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PModeMinTextbox.Click
         ' Unparsable text leaves this at zero.
-        Dim minimumPressureValueVacuum As Double = 0.00
+        Dim pModeMinimum As Double = 0.00
         ' If the user has entered a number in the input box,
-        If Double.TryParse(PModeMinTextbox.Text, minimumPressureValueVacuum) Then
-            ' then it is clamped to the limits for on/off pressures.
-            If minimumPressureValueVacuum < 0.00 Then
-                minimumPressureValueVacuum = 0.00
-            ElseIf minimumPressureValueVacuum > 4.00 Then
-                minimumPressureValueVacuum = 4.00
+        If Double.TryParse(PModeMinTextbox.Text, pModeMinimum) Then
+            ' then it is clamped to 0 to 4 V.
+            If pModeMinimum < 0.00 Then
+                pModeMinimum = 0.00
+            ElseIf pModeMinimum > 4.00 Then
+                pModeMinimum = 4.00
             End If
         End If
     End Sub

@@ -66,7 +66,7 @@ Public Class MainWindowTests
             Run(Sub()
                     form.Heater_Button.PerformClick()
                     form.TrackBar1.Value = 333
-                    CallPrivate(form, "TrackBar1_selectionchangecommitted", form.TrackBar1, EventArgs.Empty)
+                    CallPrivate(form, "TrackBar1_Scroll", form.TrackBar1, EventArgs.Empty)
                     Assert.Equal("0.900", form.AverageLabel.Text)
                 End Sub)
             WaitFor(Function() form.ValueDisplay.Text = "100.0", "Heater Drive")
