@@ -605,7 +605,7 @@ Public Class Command
     Private Sub PG_NumericUpDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PG_NumericUpDown.Click
         MainForm.ProportionalGain = Convert.ToInt32(PG_NumericUpDown.Value)
         If LoadLCBFlag = 0 Then
-            Param1 = (MainForm.ProportionalGain)
+            Param1 = MainForm.ProportionalGain
             Param2 = 0
             Param3 = 0
             CommandCode = 36
@@ -618,7 +618,7 @@ Public Class Command
         ' Integral gain uses the same rounding as the proportional gain and is sent as code 37.
         MainForm.IntegralGain = Convert.ToInt32(IG_NumericUpDown.Value)
         If LoadLCBFlag = 0 Then
-            Param1 = (MainForm.IntegralGain)
+            Param1 = MainForm.IntegralGain
             Param2 = 0
             Param3 = 0
             CommandCode = 37
@@ -631,7 +631,7 @@ Public Class Command
         ' Differential gain uses the same rounding and is sent as code 38.
         MainForm.DifferentialGain = Convert.ToInt32(DG_NumericUpDown.Value)
         If LoadLCBFlag = 0 Then
-            Param1 = (MainForm.DifferentialGain)
+            Param1 = MainForm.DifferentialGain
             Param2 = 0
             Param3 = 0
             CommandCode = 38

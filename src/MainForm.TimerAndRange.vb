@@ -10,11 +10,8 @@ Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventAr
     ' change, loads device parameters when flagged, and drains the graph queues.
     Dim iLocked As TimeSpan ' Used to hold the elapsed locked time
     Dim iSpan As TimeSpan ' Used to hold the elapsed total time
-    Dim tempTextArray() As String ' Temporary array used to store the arguements for the UART transmission
-    Dim tempforecolor As Drawing.Color ' Temporary color used to convert the mode difference setpoint to a color on the circle graph
-    Dim TempHours, TempMinutes, TempSeconds As Integer ' Temporary variables used to store the calculated hours, minutes, and seconds
-    ' Temporary variables used for the setpoint values in the mode difference, used to convert the units to a graph point
-    Dim tempxpmode, tempypmode, tempxsmode, tempysmode, tempxmodediff, tempymodediff, tempxheater, tempyheater As Double
+    ' The values of one graph point for each series
+    Dim tempypmode, tempysmode, tempymodediff, tempyheater As Double
     ' At startup, before a command has been written to the device, check to see if the firmware version has been received
     If FirmwareVersionSet = 0 Then
         If FirmwareVersion <> 0 Then
@@ -388,13 +385,13 @@ Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventAr
         ' While the graph is disabled the queues are not drained, and the backlog is plotted in
         ' one pass once it is enabled.
         While (graphQueuexPmode.Count > 0)
-            tempxpmode = CDbl(graphQueuexPmode.Dequeue())
+            graphQueuexPmode.Dequeue()
             tempypmode = CDbl(graphQueueyPmode.Dequeue())
-            tempxsmode = CDbl(graphQueuexSmode.Dequeue())
+            graphQueuexSmode.Dequeue()
             tempysmode = CDbl(graphQueueySmode.Dequeue())
-            tempxmodediff = CDbl(graphQueuexModeDifference.Dequeue())
+            graphQueuexModeDifference.Dequeue()
             tempymodediff = CDbl(graphQueueyModeDifference.Dequeue())
-            tempxheater = CDbl(graphQueuexHeater.Dequeue())
+            graphQueuexHeater.Dequeue()
             tempyheater = CDbl(graphQueueyHeater.Dequeue())
             graphCount += 1
             ScrollRate = Convert.ToInt32(NumericUpDown_Scale.Value)
