@@ -35,7 +35,7 @@ Public Class Command
     ''' Shared scratch value for every Double.TryParse below; it is overwritten on each click and
     ''' holds nothing between handlers.
     ''' </summary>
-    Dim Temp As Double = 0
+    Dim TypedValue As Double = 0
 
     ''' <summary>
     ''' Restores the dialog from the Hold fields written by Command_FormClosing. The change handlers
@@ -411,16 +411,16 @@ Public Class Command
     ''' counts before it is stored.
     ''' </summary>
     Private Sub Mode_Offset_TextBox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Offset_TextBox.Click
-        If Double.TryParse(Offset_TextBox.Text, Temp) Then
-            If Temp <= -2.5 Then
+        If Double.TryParse(Offset_TextBox.Text, TypedValue) Then
+            If TypedValue <= -2.5 Then
                 MainForm.OffsetValue = -2.5
                 Offset_TextBox.Text = "-2.50"
-            ElseIf Temp >= 2.5 Then
+            ElseIf TypedValue >= 2.5 Then
                 MainForm.OffsetValue = 2.5
                 Offset_TextBox.Text = "2.50"
             Else
-                MainForm.OffsetValue = Temp
-                Offset_TextBox.Text = Temp.ToString("0.00")
+                MainForm.OffsetValue = TypedValue
+                Offset_TextBox.Text = TypedValue.ToString("0.00")
             End If
         End If
         Offset_TextBox.Text = MainForm.OffsetValue.ToString("0.00")
@@ -442,16 +442,16 @@ Public Class Command
     ''' does not parse keeps the previous value.
     ''' </summary>
     Private Sub Mode_intensity_TextBox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Intensity_TextBox.Click
-        If Double.TryParse(Intensity_TextBox.Text, Temp) Then
-            If Temp <= 0.25 Then
+        If Double.TryParse(Intensity_TextBox.Text, TypedValue) Then
+            If TypedValue <= 0.25 Then
                 MainForm.IntensityValue = 0.25
                 Intensity_TextBox.Text = "0.25"
-            ElseIf Temp >= 4.75 Then
+            ElseIf TypedValue >= 4.75 Then
                 MainForm.IntensityValue = 4.75
                 Intensity_TextBox.Text = "4.75"
             Else
-                MainForm.IntensityValue = Temp
-                Intensity_TextBox.Text = Temp.ToString("0.00")
+                MainForm.IntensityValue = TypedValue
+                Intensity_TextBox.Text = TypedValue.ToString("0.00")
             End If
         End If
         Intensity_TextBox.Text = MainForm.IntensityValue.ToString("0.00")
@@ -472,17 +472,17 @@ Public Class Command
     ''' updated even while LoadLCBFlag is set; only the command is held back.
     ''' </summary>
     Private Sub PModeMinTextbox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PModeMin_TextBox.Click
-        If Double.TryParse(PModeMin_TextBox.Text, Temp) Then
-            If Temp <= 0 Then
+        If Double.TryParse(PModeMin_TextBox.Text, TypedValue) Then
+            If TypedValue <= 0 Then
                 MainForm.PModeMinValue = 0
                 PModeMin_TextBox.Text = "0.00"
             Else
-                If Temp >= MainForm.PModeMaxValue - 1 Then
+                If TypedValue >= MainForm.PModeMaxValue - 1 Then
                     MainForm.PModeMinValue = MainForm.PModeMaxValue - 1
                     PModeMin_TextBox.Text = (MainForm.PModeMaxValue - 1).ToString("0.00")
                 Else
-                    MainForm.PModeMinValue = Temp
-                    PModeMin_TextBox.Text = Temp.ToString("0.00")
+                    MainForm.PModeMinValue = TypedValue
+                    PModeMin_TextBox.Text = TypedValue.ToString("0.00")
                 End If
             End If
         Else
@@ -504,17 +504,17 @@ Public Class Command
     ''' Applies the same window rules to the S-mode minimum, checked against SModeMaxValue.
     ''' </summary>
     Private Sub SModeMin_TextBox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SModeMin_TextBox.Click
-        If Double.TryParse(SModeMin_TextBox.Text, Temp) Then
-            If Temp <= 0 Then
+        If Double.TryParse(SModeMin_TextBox.Text, TypedValue) Then
+            If TypedValue <= 0 Then
                 MainForm.SModeMinValue = 0
                 SModeMin_TextBox.Text = "0.000"
             Else
-                If Temp >= MainForm.SModeMaxValue - 1 Then
+                If TypedValue >= MainForm.SModeMaxValue - 1 Then
                     MainForm.SModeMinValue = MainForm.SModeMaxValue - 1
                     SModeMin_TextBox.Text = (MainForm.SModeMaxValue - 1).ToString("0.00")
                 Else
-                    MainForm.SModeMinValue = Temp
-                    SModeMin_TextBox.Text = Temp.ToString("0.00")
+                    MainForm.SModeMinValue = TypedValue
+                    SModeMin_TextBox.Text = TypedValue.ToString("0.00")
                 End If
             End If
         Else
@@ -537,17 +537,17 @@ Public Class Command
     ''' minimum at 1.50, the lowest allowed maximum is 2.50.
     ''' </summary>
     Private Sub PModeMax_TextBox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PModeMax_TextBox.Click
-        If Double.TryParse(PModeMax_TextBox.Text, Temp) Then
-            If Temp >= 5 Then
+        If Double.TryParse(PModeMax_TextBox.Text, TypedValue) Then
+            If TypedValue >= 5 Then
                 MainForm.PModeMaxValue = 5
                 PModeMax_TextBox.Text = "5.00"
             Else
-                If Temp <= MainForm.PModeMinValue + 1 Then
+                If TypedValue <= MainForm.PModeMinValue + 1 Then
                     MainForm.PModeMaxValue = MainForm.PModeMinValue + 1
                     PModeMax_TextBox.Text = (MainForm.PModeMinValue + 1).ToString("0.00")
                 Else
-                    MainForm.PModeMaxValue = Temp
-                    PModeMax_TextBox.Text = Temp.ToString("0.00")
+                    MainForm.PModeMaxValue = TypedValue
+                    PModeMax_TextBox.Text = TypedValue.ToString("0.00")
                 End If
             End If
         Else
@@ -569,17 +569,17 @@ Public Class Command
     ''' Applies the same window rules to the S-mode maximum, checked against SModeMinValue.
     ''' </summary>
     Private Sub SModeMax_TextBox_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SModeMax_TextBox.Click
-        If Double.TryParse(SModeMax_TextBox.Text, Temp) Then
-            If Temp >= 5 Then
+        If Double.TryParse(SModeMax_TextBox.Text, TypedValue) Then
+            If TypedValue >= 5 Then
                 MainForm.SModeMaxValue = 5
                 SModeMax_TextBox.Text = "5.00"
             Else
-                If Temp <= MainForm.SModeMinValue + 1 Then
+                If TypedValue <= MainForm.SModeMinValue + 1 Then
                     MainForm.SModeMaxValue = MainForm.SModeMinValue + 1
                     SModeMax_TextBox.Text = (MainForm.SModeMinValue + 1).ToString("0.00")
                 Else
-                    MainForm.SModeMaxValue = Temp
-                    SModeMax_TextBox.Text = Temp.ToString("0.00")
+                    MainForm.SModeMaxValue = TypedValue
+                    SModeMax_TextBox.Text = TypedValue.ToString("0.00")
                 End If
             End If
         Else

@@ -319,21 +319,21 @@ Partial Public Class MainForm
         ' When you open with a serial port and clear the window then it will
         'be automatically closed.
 
-        Dim dummy As MenuItem
+        Dim portItem As MenuItem
 
         ' Items are removed from the end so that the indices still to be visited do not shift.
         For x As Integer = menuItems.Count - 1 To 0 Step -1
-            dummy = menuItems.Item(x)
-            myMenuItemUSBPort.MenuItems.Remove(dummy)
+            portItem = menuItems.Item(x)
+            myMenuItemUSBPort.MenuItems.Remove(portItem)
         Next
         menuItems.Clear()
         ' Get a list of serial port names.
         For Each sp As String In My.Computer.Ports.SerialPortNames
 
-            dummy = New MenuItem(sp)
-            myMenuItemUSBPort.MenuItems.Add(dummy)
-            menuItems.Add(dummy)
-            AddHandler dummy.Click, AddressOf Comport_Click
+            portItem = New MenuItem(sp)
+            myMenuItemUSBPort.MenuItems.Add(portItem)
+            menuItems.Add(portItem)
+            AddHandler portItem.Click, AddressOf Comport_Click
 
             mnuBar.MenuItems.Add(myMenuItemUSBPort) 'highlighting >> many times displays window
 
